@@ -290,9 +290,14 @@ Public Class Form1
     End Sub
 
     Private Sub ikona_MouseDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ikona.MouseDoubleClick
+        Me.WindowState = System.Windows.Forms.FormWindowState.Normal
+        ' Under Mono the window manager reports the restored state a moment later, and until then
+        ' the Resize that showing the window raises would read Minimized and hide it again.
+        Do While Me.WindowState = FormWindowState.Minimized
+            Application.DoEvents()
+        Loop
         Me.Visible = True
         ikona.Visible = False
-        Me.WindowState = System.Windows.Forms.FormWindowState.Normal
     End Sub
 
     Private Sub OProgramuToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OProgramuToolStripMenuItem.Click
@@ -303,9 +308,7 @@ Public Class Form1
     End Sub
 
     Private Sub ObnovitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ObnovitToolStripMenuItem.Click
-        Me.Visible = True
-        ikona.Visible = False
-        Me.WindowState = System.Windows.Forms.FormWindowState.Normal
+        ikona_MouseDoubleClick(sender, Nothing)
     End Sub
 
     Private Sub ZastavitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ZastavitToolStripMenuItem.Click
