@@ -17,6 +17,12 @@ Public Class Form1
 
         ' The date and the masked time are joined as text and converted implicitly to Date, so the
         ' dd.MM.yyyy order must be readable by the current culture.
+        ' An unfinished or out-of-range time is no Date, so it is sent back to the time field.
+        If Not IsDate(datum.Value.ToString("dd.MM.yyyy") + " " + cas.Text.ToString) Then
+            MsgBox("Špatně zadaný čas!", MsgBoxStyle.Information, "Chyba")
+            cas.Focus()
+            Exit Sub
+        End If
         ted = datum.Value.ToString("dd.MM.yyyy") + " " + cas.Text.ToString ' vyberu datum vypnuti
 
         ' Only a moment still in the future can be scheduled.
@@ -248,6 +254,7 @@ Public Class Form1
                 ikona.BalloonTipTitle = "Autovypnutí - neaktivní"
                 ikona.BalloonTipText = "Vypnuto"
                 ZastavitToolStripMenuItem.Enabled = False
+                Zastavit.Enabled = False
             End If
             ' Stopping here keeps the action from running again on the next tick.
             Kontrola.Stop()

@@ -168,8 +168,10 @@ Public Class Form1Tests
         Dim casy As New List(Of String) From {Now.ToString("HH:mm")}
         f.Start.PerformClick()
         casy.Add(Now.ToString("HH:mm"))
-        Assert.Equal({"Byl zadán starší datum nebo čas!"}, zpravy)
         Assert.Contains(f.cas.Text, casy)
+        f.cas.Text = "1"
+        f.Start.PerformClick()
+        Assert.Equal({"Byl zadán starší datum nebo čas!", "Špatně zadaný čas!"}, zpravy)
         Assert.True(f.Visible And f.Start.Enabled)
         Assert.False(f.Kontrola.Enabled)
     End Sub
