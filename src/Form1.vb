@@ -11,19 +11,16 @@ Public Class Form1
         Dim min As Integer
         Dim zprava As String = ""
         Dim pom As String
-        Dim velkost As Date
-        Dim poms As Integer
-        Dim pomm As Integer
 
         ' The date and the masked time are joined as text and converted implicitly to Date, so the
         ' dd.MM.yyyy order must be readable by the current culture.
         ' An unfinished or out-of-range time is no Date, so it is sent back to the time field.
-        If Not IsDate(datum.Value.ToString("dd.MM.yyyy") + " " + cas.Text.ToString) Then
+        If Not IsDate(datum.Value.ToString("dd.MM.yyyy") + " " + cas.Text) Then
             MsgBox("Špatně zadaný čas!", MsgBoxStyle.Information, "Chyba")
             cas.Focus()
             Exit Sub
         End If
-        ted = datum.Value.ToString("dd.MM.yyyy") + " " + cas.Text.ToString ' vyberu datum vypnuti
+        ted = datum.Value.ToString("dd.MM.yyyy") + " " + cas.Text ' vyberu datum vypnuti
 
         ' Only a moment still in the future can be scheduled.
         If ted > Now Then
@@ -36,7 +33,7 @@ Public Class Form1
             If MsgBox(zprava, MsgBoxStyle.OkCancel, "Spuštění") = MsgBoxResult.Ok Then
                 ' The full target moment is stored back in datum, so Kontrola_Tick compares
                 ' against datum.Value alone even though the picker shows only the date.
-                datum.Value = datum.Value.ToString("dd.MM.yyyy") + " " + cas.Text.ToString
+                datum.Value = datum.Value.ToString("dd.MM.yyyy") + " " + cas.Text
                 datum.Enabled = False
                 cas.Enabled = False
                 volba1.Enabled = False
@@ -67,24 +64,22 @@ Public Class Form1
                     pom = pom & "Zamčení za "
                 End If
 
-                ' Ticks are 100 ns, so 10000000 ticks make one second. For a target 2 h 35 min 20
-                ' s ahead: 9320 s / 60 = 155.33, Int gives 155, then hod = 2 and min = 35.
-                min = Int(((datum.Value.Ticks - Now.Ticks) / 10000000) / 60)
+                ' For a target 2 h 35 min 20 s ahead: 9320 s / 60 = 155.33, Int gives 155, then
+                ' hod = 2 and min = 35.
+                min = Int(((datum.Value.Ticks - Now.Ticks) / TimeSpan.TicksPerSecond) / 60)
                 hod = Int(min / 60)
                 min = min - (hod * 60)
                 ' With less than one whole minute left, the remaining seconds are shown instead.
                 If min = 0 And hod = 0 Then
-                    velkost = datum.Value
-                    min = Int((velkost.Ticks - Now.Ticks) / 10000000)
+                    min = Int((datum.Value.Ticks - Now.Ticks) / TimeSpan.TicksPerSecond)
                     pom = pom + Str(min) + " sekund"
                     ikona.BalloonTipText = pom
                 Else
                     If hod > 0 Then
                         pom = pom & Str(hod).Trim
-                        poms = hod
                         ' Czech plural forms are 1, 2 to 4, and 5 or more. Zero hours never
                         ' reaches this point because of the hod > 0 test.
-                        Select Case poms
+                        Select Case hod
                             Case 1
                                 pom = pom & " hodinu a "
                             Case 2, 3, 4
@@ -94,8 +89,7 @@ Public Class Form1
                         End Select
                     End If
                     pom = pom & Str(min).Trim
-                    pomm = min
-                    Select Case pomm
+                    Select Case min
                         Case 0
                             pom = pom & " minut"
                         Case 1
@@ -174,9 +168,6 @@ Public Class Form1
         Dim hod As Integer
         Dim min As Integer
         Dim pom As String = ""
-        Dim velkost As Date
-        Dim poms As Integer
-        Dim pomm As Integer
         If volba1.Checked = True Then
             ikona.BalloonTipTitle = "Autovypnutí - aktivní"
             pom = pom & "Vypnutí za "
@@ -193,12 +184,11 @@ Public Class Form1
             ikona.BalloonTipTitle = "Autouzamčení - aktivní"
             pom = pom & "Zamčení za "
         End If
-        min = Int(((datum.Value.Ticks - Now.Ticks) / 10000000) / 60)
+        min = Int(((datum.Value.Ticks - Now.Ticks) / TimeSpan.TicksPerSecond) / 60)
         hod = Int(min / 60)
         min = min - (hod * 60)
         If min = 0 And hod = 0 Then
-            velkost = datum.Value
-            min = Int((velkost.Ticks - Now.Ticks) / 10000000)
+            min = Int((datum.Value.Ticks - Now.Ticks) / TimeSpan.TicksPerSecond)
             ' Under one second remains, so the action is about to run.
             If min < 1 Then
                 pom = pom + " .... probíhá "
@@ -210,8 +200,7 @@ Public Class Form1
         Else
             If hod > 0 Then
                 pom = pom & Str(hod).Trim
-                poms = hod
-                Select Case poms
+                Select Case hod
                     Case 1
                         pom = pom & " hodinu a "
                     Case 2, 3, 4
@@ -221,8 +210,7 @@ Public Class Form1
                 End Select
             End If
             pom = pom & Str(min).Trim
-            pomm = min
-            Select Case pomm
+            Select Case min
                 Case 0
                     pom = pom & " minut"
                 Case 1
