@@ -6,9 +6,10 @@ Public Class Form1
 
     Private Sub Start_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Start.Click
 
-        Dim ted As Date
+        Dim cil As Date
         Dim hod As Integer
         Dim min As Integer
+        Dim sek As Integer
         Dim zprava As String = ""
         Dim pom As String
 
@@ -20,10 +21,10 @@ Public Class Form1
             cas.Focus()
             Exit Sub
         End If
-        ted = datum.Value.ToString("dd.MM.yyyy") + " " + cas.Text ' vyberu datum vypnuti
+        cil = datum.Value.ToString("dd.MM.yyyy") + " " + cas.Text ' vyberu datum vypnuti
 
         ' Only a moment still in the future can be scheduled.
-        If ted > Now Then
+        If cil > Now Then
             If volba1.Checked = True Then zprava = "Spustit automatické vypnutí?"
             If volba2.Checked = True Then zprava = "Spustit automatické odhlášení?"
             If volba3.Checked = True Then zprava = "Spustit automatický restart?"
@@ -71,8 +72,8 @@ Public Class Form1
                 min = min - (hod * 60)
                 ' With less than one whole minute left, the remaining seconds are shown instead.
                 If min = 0 And hod = 0 Then
-                    min = Int((datum.Value.Ticks - Now.Ticks) / TimeSpan.TicksPerSecond)
-                    pom = pom + Str(min) + " sekund"
+                    sek = Int((datum.Value.Ticks - Now.Ticks) / TimeSpan.TicksPerSecond)
+                    pom = pom + Str(sek) + " sekund"
                     ikona.BalloonTipText = pom
                 Else
                     If hod > 0 Then
@@ -167,6 +168,7 @@ Public Class Form1
         ikona.BalloonTipIcon = ToolTipIcon.Info
         Dim hod As Integer
         Dim min As Integer
+        Dim sek As Integer
         Dim pom As String = ""
         If volba1.Checked = True Then
             ikona.BalloonTipTitle = "Autovypnutí - aktivní"
@@ -188,12 +190,12 @@ Public Class Form1
         hod = Int(min / 60)
         min = min - (hod * 60)
         If min = 0 And hod = 0 Then
-            min = Int((datum.Value.Ticks - Now.Ticks) / TimeSpan.TicksPerSecond)
+            sek = Int((datum.Value.Ticks - Now.Ticks) / TimeSpan.TicksPerSecond)
             ' Under one second remains, so the action is about to run.
-            If min < 1 Then
+            If sek < 1 Then
                 pom = pom + " .... probíhá "
             Else
-                pom = pom + Str(min) + " sekund"
+                pom = pom + Str(sek) + " sekund"
                 ikona.BalloonTipText = pom
                 ikona.ShowBalloonTip(10)
             End If
@@ -275,7 +277,7 @@ Public Class Form1
         End If
     End Sub
 
-    Private Sub Ikona_MouseClick(ByVal sender As Object, _
+    Private Sub ikona_MouseClick(ByVal sender As Object, _
       ByVal e As MouseEventArgs) Handles ikona.MouseClick
         ' A left click shows the last balloon text again, while the right button is left to the
         ' context menu.
