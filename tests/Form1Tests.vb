@@ -1,5 +1,5 @@
 ''' <summary>
-''' One test for each job of ../shared/jobs.md, driving the real Form1 under the Czech culture.
+''' One test for each of the program's jobs, driving the real Form1 under the Czech culture.
 ''' Message boxes are answered by a Forms timer, which also records their texts; the actions reach
 ''' the stand-ins in stubs/, which write to a log of the test's own.
 ''' </summary>
@@ -91,7 +91,7 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub J1_StartOpensTheMainWindowReady()
+    Public Sub StartOpensTheMainWindowReady()
         Dim f As Form1 = Nothing
         Dim casy As New List(Of String) From {Now.ToString("HH:mm")}
         AddHandler hlidac.Tick, Sub()
@@ -113,7 +113,7 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub J2_ShutdownLogoffAndRestartRunOnceWhenTheMomentPasses()
+    Public Sub ShutdownLogoffAndRestartRunOnceWhenTheMomentPasses()
         Dim f = Otevri()
         odpoved = DialogResult.Cancel
         Naplanuj(f, f.volba1, 156)
@@ -136,7 +136,7 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub J3_LockRunsOnceAndReadiesTheWindowAgain()
+    Public Sub LockRunsOnceAndReadiesTheWindowAgain()
         Dim f = Otevri()
         Naplanuj(f, f.volba4, 2)
         Assert.StartsWith("Zamčení za ", f.ikona.BalloonTipText)
@@ -146,7 +146,7 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub J4_EachTickRebuildsTheCountdown()
+    Public Sub EachTickRebuildsTheCountdown()
         Dim f = Otevri()
         Naplanuj(f, f.volba1, 62)
         Assert.Equal("Autovypnutí - aktivuji", f.ikona.BalloonTipTitle)
@@ -161,7 +161,7 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub J5_APastMomentIsRefused()
+    Public Sub APastMomentIsRefused()
         Dim f = Otevri()
         f.datum.Value = Today.AddDays(-1)
         f.cas.Text = Now.AddHours(1).ToString("HH:mm")
@@ -177,7 +177,7 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub J6_StopEndsTheCountdown()
+    Public Sub StopEndsTheCountdown()
         Dim f = Otevri()
         Naplanuj(f, f.volba1, 10)
         f.ObnovitToolStripMenuItem.PerformClick()
@@ -196,7 +196,7 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub J7_MinimizingHidesToTheTrayAndRestoringBringsItBack()
+    Public Sub MinimizingHidesToTheTrayAndRestoringBringsItBack()
         Dim f = Otevri()
         For Each obnov As Action In {Sub() GetType(NotifyIcon).GetMethod("OnMouseDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.ikona, {New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0)}), Sub() f.ObnovitToolStripMenuItem.PerformClick()}
             f.WindowState = FormWindowState.Minimized
@@ -211,7 +211,7 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub J8_TheTypedTimeIsChecked()
+    Public Sub TheTypedTimeIsChecked()
         Dim f = Otevri()
         For Each cas In {"1", "23:59", "24:00", "12:60"}
             f.cas.Text = cas
@@ -220,7 +220,7 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub J9_AboutShowsTheNameAndVersionAndCloses()
+    Public Sub AboutShowsTheNameAndVersionAndCloses()
         Dim f = Otevri()
         f.OProgramuToolStripMenuItem.PerformClick()
         Dim o = Application.OpenForms.OfType(Of oprogramu)().Single()
@@ -232,7 +232,7 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub J10_QuitAsksFirst()
+    Public Sub QuitAsksFirst()
         Dim f = Otevri()
         odpoved = DialogResult.Cancel
         f.Konec.PerformClick()
